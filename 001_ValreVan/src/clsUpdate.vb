@@ -1,6 +1,6 @@
 Imports ICSharpCode.SharpZipLib.Core
 Imports ICSharpCode.SharpZipLib.Zip
-Imports LorreNex
+Imports SJVars
 
 Public Class clsUpdate
 

@@ -1,7 +1,7 @@
 Imports ICSharpCode.SharpZipLib.Core
 Imports ICSharpCode.SharpZipLib.Zip
 Imports ICSharpCode.SharpZipLib.Zip.Compression
-Imports LorreNex
+Imports SJVars
 
 ''' <summary>
 ''' Builds a new zip from a list of full file paths. Entry names are relative to RootDirectory.
@@ -14,7 +14,7 @@ Public Class clsZip
 
     Public Event ZipProgress(Current As Integer, TotalToZip As Integer)
     Public Event Message(Statusstring As String)
-    Dim cDelay As New Lorbeto.cDelay
+    Dim cDelay As New Spacejock.cDelay
 
     Public Sub New()
     End Sub
