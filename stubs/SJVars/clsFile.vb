@@ -80,7 +80,7 @@ Namespace SJVars
         Public Function RunFile(Target As String) As Boolean
             Try
                 If Environment.OSVersion.Platform = PlatformID.Unix Then
-                    Process.Start("xdg-open", """" & Target & """")
+                    Process.Start(New ProcessStartInfo("xdg-open", """" & Target & """") With {.UseShellExecute = False})
                 Else
                     Process.Start(Target)
                 End If
