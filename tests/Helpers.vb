@@ -100,6 +100,11 @@ Public Module UI
         Return Text
     End Function
 
+    ''' <summary>Clicks a button or menu item, wherever it stands.</summary>
+    Public Sub Click(Item As Object)
+        CallPrivate(Item, "OnClick", EventArgs.Empty)
+    End Sub
+
     ''' <summary>Calls a member the form keeps to itself, as its own events do.</summary>
     Public Function CallPrivate(Target As Object, Name As String, ParamArray Args() As Object) As Object
         Return Target.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(Target, Args)

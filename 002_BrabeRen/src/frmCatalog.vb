@@ -155,7 +155,7 @@ Public Class frmCatalog
                     ' in Wonderland, by Lewis Carroll" gives prefix "Lewis Carroll - " and title
                     ' "Alice in Wonderland".
                     Prefix = Mid(strBook, InStrRev(strBook, " by ", -1, CompareMethod.Text) + 4) & " - "
-                    strBook = Strings.Left(strBook, InStrRev(strBook, " by ", -1, CompareMethod.Text))
+                    strBook = Strings.Left(strBook, InStrRev(strBook, " by ", -1, CompareMethod.Text) - 1)
                     If strBook.EndsWith(",") Then strBook = strBook.Substring(0, strBook.Length - 1)
                     strBook = strBook.Trim
                     strBook = clsShared.cText.RemoveDblSpaces(strBook)
