@@ -65,11 +65,20 @@ Public Module UI
     ''' <summary>Runs Action; each modal dialog it opens meanwhile is handed to Answer once.</summary>
     Public Sub WithDialogs(Answer As Action(Of Form), Action As Action)
         Dim Seen As New HashSet(Of Form)
+        Dim Failure As Exception = Nothing
         Dim Watch As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler Watch.Tick, Sub()
                                    For Each Dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal AndAlso Not Seen.Contains(f)).ToList()
                                        Seen.Add(Dialog)
-                                       Answer(Dialog)
+                                       ' Answered from the dialog's own loop, so a dialog it opens is watched too.
+                                       Dialog.BeginInvoke(Sub()
+                                                              Try
+                                                                  Answer(Dialog)
+                                                              Catch ex As Exception
+                                                                  If Failure Is Nothing Then Failure = ex
+                                                                  Dialog.Close()
+                                                              End Try
+                                                          End Sub)
                                    Next
                                End Sub
         Watch.Start()
@@ -78,6 +87,7 @@ Public Module UI
         Finally
             Watch.Stop()
         End Try
+        If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
     End Sub
 
     ''' <summary>Runs Action, answering its message boxes in turn, and returns their texts.</summary>
@@ -104,6 +114,18 @@ Public Module UI
     Public Sub Click(Item As Object)
         CallPrivate(Item, "OnClick", EventArgs.Empty)
     End Sub
+
+    ''' <summary>A field or property the form keeps to itself.</summary>
+    Public Function Field(Target As Object, Name As String) As Object
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+        Dim Found As FieldInfo = Target.GetType().GetField(Name, Flags)
+        Return If(Found IsNot Nothing, Found.GetValue(Target), Target.GetType().GetProperty(Name, Flags).GetValue(Target))
+    End Function
+
+    ''' <summary>The controls of a form, at any depth.</summary>
+    Public Function AllControls(Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
 
     ''' <summary>Calls a member the form keeps to itself, as its own events do.</summary>
     Public Function CallPrivate(Target As Object, Name As String, ParamArray Args() As Object) As Object

@@ -37,6 +37,8 @@ Friend Class frmLex
         WordPair.Text2.Text = wp.NewWord
         WordPair.Cancelled = True
         WordPair.ShowDialog()
+        ' Mono leaves this window disabled when a dialog ends by hiding itself, as frmWordPair does.
+        Me.Enabled = True
         If Not WordPair.Cancelled And WordPair.Text1.Text <> "" Then
             wp.OriginalWord = WordPair.Text1.Text
             wp.NewWord = WordPair.Text2.Text

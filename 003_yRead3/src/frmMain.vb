@@ -744,6 +744,8 @@ Partial Friend Class frmMain
         cSubs.BusyMouse()
         cDelay.DoEvents()
         GUT.ShowDialog()
+        ' Mono leaves this window disabled when a dialog ends by hiding itself, as the catalogue does.
+        Me.Enabled = True
         Application.DoEvents()
         If GUT.FileToRead <> "" Then
             LoadFile(GUT.FileToRead)
