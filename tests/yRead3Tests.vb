@@ -423,10 +423,12 @@ Public Class yRead3Tests
                               Tool.WaitForExit()
                               Return Answer.Trim()
                           End Function
-            Window = Xdotool("search --name ""^yRead3 - book.txt""").Split(ControlChars.Lf).Last()
+            Window = Xdotool("search --sync --onlyvisible --name ""^yRead3 - book.txt""").Split(ControlChars.Lf).Last()
             Xdotool("windowfocus --sync " & Window)
             Xdotool("key alt+f Up Return")
-            Assert.True(Running.WaitForExit(20000))
+            Dim Ended As Boolean = Running.WaitForExit(20000)
+            If Not Ended Then Running.Kill()
+            Assert.True(Ended)
         End Using
         Dim Settings As String = File.ReadAllText(Path.Combine(Data, "yRead3", "yRead3.ini"))
         Assert.Matches("MainLeft=\d+", Settings)
