@@ -373,12 +373,18 @@ Public Class yRead3Tests
     End Sub
 
     <Fact>
-    Public Sub LoadFile_JoinsGutenbergLines_TurnsDashes_AndSkipsTheHeader()
+    Public Sub LoadFile_JoinsGutenbergLines_TurnsDashes_ReadsHtmlAndRtf_AndSkipsTheHeader()
         Run(Sub()
                 Start()
                 CallPrivate(Main, "LoadFile", Book("A Project Gutenberg text" & vbCrLf & "A well--made" & vbCrLf & "half-line." & vbCrLf & vbCrLf & "Next."))
                 Assert.Equal("A Project Gutenberg text A well " & ChrW(&H2014) & "made half" & ChrW(&H2013) & "line." & vbLf & vbLf & "Next.", Main.RichTextBox1.Text.Replace(vbCr, ""))
                 Assert.Equal(0, Main.RichTextBox1.SelectionStart)
+
+                CallPrivate(Main, "LoadFile", Book("<html><head><title>T</title></head><body><p>Hello <b>world</b>.</p><p>Fish &amp; chips.</p></body></html>"))
+                Assert.Equal("Hello world." & vbLf & vbLf & "Fish & chips.", Main.RichTextBox1.Text.Replace(vbCr, "").Trim())
+                File.WriteAllText(Folder & "book.rtf", "{\rtf1\ansi Plain {\b bold} text.}")
+                CallPrivate(Main, "LoadFile", Folder & "book.rtf")
+                Assert.Equal("Plain bold text.", Main.RichTextBox1.Text.Trim())
 
                 ' The caret goes three characters past the "***" that closes the header.
                 For Each Header As String In {"*** START OF THIS EBOOK ***", "Old header *END* small print ends ***"}
