@@ -94,7 +94,7 @@ Public Module UI
     Public Function Answering(Action As Action, ParamArray Answers() As DialogResult) As List(Of String)
         Dim Texts As New List(Of String)
         WithDialogs(Sub(Dialog)
-                        Texts.Add(CStr(Dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog)))
+                        Texts.Add(CStr(Field(Dialog, "msgbox_text")))
                         Dialog.DialogResult = Answers(Math.Min(Texts.Count, Answers.Length) - 1)
                     End Sub, Action)
         Return Texts

@@ -326,7 +326,7 @@ Public Class yRead3Tests
                                     Reg.AcceptButton.PerformClick()
                                     Reg.CancelButton.PerformClick()
                                 Else
-                                    Asked.Add(CStr(Dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dialog)))
+                                    Asked.Add(CStr(Field(Dialog, "msgbox_text")))
                                     Dialog.DialogResult = DialogResult.OK
                                 End If
                             End Sub, Sub() Click(Main.RegisterToolStripMenuItem))

@@ -14,12 +14,16 @@ Friend Class clsDict
         End Get
     End Property
 
+    Private Function DictPath() As String
+        Return System.IO.Path.Combine(DataPath, DictFile)
+    End Function
+
     Public Sub LoadWords()
         Dim Pos As Integer
         Dim wp As clsWordPair
         Words.Clear()
-        If Not clsShared.cFile.FileExists(System.IO.Path.Combine(DataPath, DictFile)) Then Exit Sub
-        For Each Line As String In clsShared.cFile.TextFileIntoArray(System.IO.Path.Combine(DataPath, DictFile))
+        If Not clsShared.cFile.FileExists(DictPath()) Then Exit Sub
+        For Each Line As String In clsShared.cFile.TextFileIntoArray(DictPath())
             Pos = InStr(Line, "=")
             If Pos > 1 Then
                 wp = New clsWordPair
@@ -35,6 +39,6 @@ Friend Class clsDict
         For Each wp As clsWordPair In Words
             Lines.AppendLine(wp.OriginalWord & "=" & wp.NewWord)
         Next
-        clsShared.cFile.WriteTextFile(System.IO.Path.Combine(DataPath, DictFile), Lines.ToString, False)
+        clsShared.cFile.WriteTextFile(DictPath(), Lines.ToString, False)
     End Sub
 End Class
