@@ -85,11 +85,12 @@ Public Class yRead3Tests
     <Fact>
     Public Sub FileOnTheCommandLine_IsLoadedAndReadAtOnce()
         Run(Sub()
-                Start(Book("Read me now. Then this."))
+                Start(Book("Read me now. Then this." & vbCrLf & vbCrLf & "Next paragraph."))
                 Assert.True(WaitFor(Function() Main.tsbPlay.Enabled, 10))
             End Sub)
         Assert.Contains("): Read me now." & vbLf, Spoken.ToString().Replace(vbCr, ""))
         Assert.Contains("): Then this." & vbLf, Spoken.ToString().Replace(vbCr, ""))
+        Assert.Contains("): Next paragraph." & vbLf, Spoken.ToString().Replace(vbCr, ""))
     End Sub
 
     <Fact>

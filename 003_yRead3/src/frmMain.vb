@@ -488,6 +488,9 @@ Partial Friend Class frmMain
                 ' "--" must be replaced before "-", or a double dash would become two Chr(150).
                 MYREADER = Replace(MYREADER, "--", " " & Chr(151))
                 MYREADER = Replace(MYREADER, "-", Chr(150))
+                ' Line breaks go in as LF, as the Windows box keeps them; Mono's would keep CRLF,
+                ' which EndOfSentence and AddSentence do not expect.
+                MYREADER = MYREADER.Replace(vbCrLf, vbLf)
 
                 ' Text containing a backslash is tried as RTF first and falls back to plain text.
                 If InStr(MYREADER, "\") > 0 Then
