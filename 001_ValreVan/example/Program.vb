@@ -18,13 +18,20 @@ Module Program
         Dim Output As String = If(args.Length > 1, Path.GetFullPath(args(1)), Root & "-zips")
         Directory.CreateDirectory(Output)
         SJVars.clsShared.cLog.OverrideLogFilename(Path.Combine(Output, "log.txt"))
-        Dim Files() As String = Directory.GetFiles(Root, "*", SearchOption.AllDirectories).OrderBy(Function(f) f).ToArray()
+        Dim Files() As String = If(Directory.Exists(Root), Directory.GetFiles(Root, "*", SearchOption.AllDirectories).OrderBy(Function(f) f).ToArray(), {})
         Zip.RootDirectory = Root
 
         Show("ZipFolder", Zip.ZipFolder(Root, Path.Combine(Output, "folder.zip")))
+        If Files.Length = 0 Then
+            ' The library has logged why it could not zip: that reason ends the run.
+            SJVars.clsShared.cLog.WriteActionsToLog()
+            Console.WriteLine(File.ReadAllLines(SJVars.clsShared.cLog.CurrentLogFilename).Last())
+            Environment.Exit(1)
+        End If
 
-        ' AddFileToZip names entries from the zip's own folder, so this zip is made in the root.
-        Dim OneZip As String = Path.Combine(Root, "single.zip")
+        ' AddFileToZip names entries from the zip's own folder, so this zip is made in the root,
+        ' under a name that no file of the user's has.
+        Dim OneZip As String = Path.Combine(Root, Guid.NewGuid().ToString("N") & ".zip")
         Show("Zip", Zip.Zip(OneZip, Files.First()))
         Show("AddFileToZip", Zip.AddFileToZip(OneZip, Files.Last()))
         File.Copy(OneZip, Path.Combine(Output, "single.zip"), True)
