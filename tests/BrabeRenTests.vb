@@ -146,9 +146,12 @@ Public Class BrabeRenTests
     Public Sub Filter_NarrowsTheListAfterAPause_AndXClearsIt()
         Run(Sub()
                 Generate()
+                SelectTitle("Unicode Book, by Some Writer")
                 Catalog.txtSearch.Text = "oz"
                 Assert.True(WaitFor(Function() Catalog.Text = "Project Gutenberg: 2 items matching 'oz'.", 5))
                 Assert.Equal("Another Oz Book *PG-OZ*", Titles()(0))
+                SelectTitle("Oz Book by Oz Author *PG-OZ*")
+                Assert.Equal({"Oz Book by Oz Author *PG-OZ*", "http://gutenberg.net.au/0100011/0100011.txt", "0100011.txt"}, {Catalog.lblTitle.Text, Catalog.txtUrl.Text, Catalog.lblFilename.Text})
                 Click(Catalog.cmdClear)
                 Assert.Equal("Project Gutenberg: 8 titles.", Catalog.Text)
                 Assert.Equal(8, Titles().Length)
@@ -190,10 +193,12 @@ Public Class BrabeRenTests
     Public Sub Read_DownloadsHidesAndHandsTheFileBack()
         Run(Sub()
                 Generate()
+                Dim Books As String = NewFolder()
+                Catalog.txtDownloadPath.Text = Books
                 SelectTitle("Short Path Book, by A Writer")
-                CallPrivate(Catalog, "ListView1_DoubleClick", Catalog.ListView1, EventArgs.Empty)
+                Assert.Empty(Answering(Sub() CallPrivate(Catalog, "ListView1_DoubleClick", Catalog.ListView1, EventArgs.Empty), DialogResult.OK))
                 Assert.False(Catalog.Visible)
-                Assert.Equal(DataPath & "A Writer - Short Path Book (GUT 2222).txt", Catalog.FileToRead)
+                Assert.Equal(Books & "A Writer - Short Path Book (GUT 2222).txt", Catalog.FileToRead)
                 Assert.True(File.Exists(Catalog.FileToRead))
             End Sub)
     End Sub

@@ -254,6 +254,10 @@ Public Class yRead3Tests
                 Assert.Equal("Free words.", Main.RichTextBox1.Text)
                 Assert.Equal("yRead3 - An Author - A Free Book (GUT 99).txt (Unregistered Version)", Main.Text)
                 Assert.True(WaitFor(Function() Main.tsbPlay.Enabled, 10))
+                ' Closed without a choice, the catalogue hands nothing back.
+                Main.RichTextBox1.Text = "Kept."
+                WithDialogs(Sub(Dialog) Dialog.Close(), Sub() Click(Main.ProjectGutenbergCatalogToolStripMenuItem))
+                Assert.Equal("Kept.", Main.RichTextBox1.Text)
             End Sub)
         Assert.Contains("): Free words.", Spoken.ToString())
         File.Delete(Path.Combine(Data, "GutIndex2.txt"))

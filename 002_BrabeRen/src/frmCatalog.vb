@@ -203,8 +203,8 @@ Public Class frmCatalog
         Dim sFinalFile As String
 
         If DownloadAndUnpack() = True Then
-            TextFile = IO.Path.Combine(sDataPath, clsShared.cFile.Fileroot(ShortFilename) & "." & clsShared.cFile.ExtOnly(ShortFilename))
-            sFinalFile = IO.Path.Combine(sDataPath, LongFilename)
+            TextFile = IO.Path.Combine(txtDownloadPath.Text, clsShared.cFile.Fileroot(ShortFilename) & "." & clsShared.cFile.ExtOnly(ShortFilename))
+            sFinalFile = IO.Path.Combine(txtDownloadPath.Text, LongFilename)
 
             If clsShared.cFile.FileExists(TextFile) = True Then
                 clsShared.cFile.EraseFile(sFinalFile)
@@ -1495,6 +1495,9 @@ ErrorHandler:
         Text = "Project Gutenberg: " & colDisplayItems.Count & " items matching '" & strFilter & "'."
 
         'code to update virtual window
+        ' For Mono: only a size change in virtual mode drops the focused and selected index of the
+        ' longer list, which it would keep past the end of the new one.
+        ListView1.VirtualListSize = 0
         ListView1.VirtualMode = False
         ' When nothing matches, virtual mode stays off and the list shows no rows.
         If colDisplayItems.Count > 0 Then

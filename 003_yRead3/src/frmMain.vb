@@ -746,6 +746,8 @@ Partial Friend Class frmMain
     Private Sub ProjectGutenbergCatalogToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProjectGutenbergCatalogToolStripMenuItem.Click, tsbGut.Click
         cSubs.BusyMouse()
         cDelay.DoEvents()
+        ' Only a new Read hands a book back: the last one is cleared first.
+        GUT.ResetPick()
         GUT.ShowDialog()
         ' Mono leaves this window disabled when a dialog ends by hiding itself, as the catalogue does.
         Me.Enabled = True
