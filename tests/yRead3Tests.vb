@@ -85,12 +85,13 @@ Public Class yRead3Tests
     <Fact>
     Public Sub FileOnTheCommandLine_IsLoadedAndReadAtOnce()
         Run(Sub()
-                Start(Book("Read me now. Then this." & vbCrLf & vbCrLf & "Next paragraph."))
+                Start(Book("Read me now. Then this." & vbCrLf & vbCrLf & "Next paragraph." & vbCrLf & vbCrLf & vbCrLf & vbCrLf & "Last one."))
                 Assert.True(WaitFor(Function() Main.tsbPlay.Enabled, 10))
             End Sub)
         Assert.Contains("): Read me now." & vbLf, Spoken.ToString().Replace(vbCr, ""))
         Assert.Contains("): Then this." & vbLf, Spoken.ToString().Replace(vbCr, ""))
         Assert.Contains("): Next paragraph." & vbLf, Spoken.ToString().Replace(vbCr, ""))
+        Assert.Contains("): Last one." & vbLf, Spoken.ToString().Replace(vbCr, ""))
     End Sub
 
     <Fact>

@@ -348,11 +348,11 @@ Partial Friend Class frmMain
                     If Mid(RichTextBox1.Text, SpeakStartPos + 1, 1) = Chr(32) Then SpeakStartPos = SpeakStartPos + 1 : TrimmedSomething = True
                 Loop While TrimmedSomething
 
+                ' In a run of line breaks the sentence can end inside the run that was skipped, so
+                ' its end is taken again from the new start and reading goes on past the run.
+                If SpeakStartPos > SpeakEndPos Then SpeakEndPos = EndOfSentence(RichTextBox1.Text, SpeakStartPos)
 
                 RichTextBox1.SelectionStart = SpeakStartPos
-                ' If skipping moved SpeakStartPos past SpeakEndPos, the length is negative and
-                ' this or the Substring below throws. The catch leaves the result False and
-                ' reading stops.
                 RichTextBox1.SelectionLength = SpeakEndPos - SpeakStartPos
                 Try
                     SentenceToSpeak = RichTextBox1.Text.Substring(SpeakStartPos, SpeakEndPos - SpeakStartPos)
