@@ -12,11 +12,12 @@ Public Class BrabeRenTests
     Private ReadOnly DataPath As String = NewFolder()
     Private Catalog As frmCatalog
 
-    Private Const LsR As String = ".:" & vbLf & "1" & vbLf & "etext99" & vbLf & vbLf &
+    Private Const LsR As String = ".:" & vbLf & "1" & vbLf & "etext98" & vbLf & "etext99" & vbLf & vbLf &
         "./1/1/11:" & vbLf & "11.txt" & vbLf & "11.zip" & vbLf & vbLf &
         "./1/2/3/4/5/12345:" & vbLf & "12345-0.txt" & vbLf & vbLf &
         "./2/2/2/2222:" & vbLf & "2222.txt" & vbLf & vbLf &
         "./3/3333:" & vbLf & "3333-8.txt" & vbLf & vbLf &
+        "./etext98:" & vbLf & "oldbk10.txt" & vbLf & vbLf &
         "./etext99:" & vbLf & "oldbk10.txt" & vbLf & "2lice10.txt" & vbLf & "readme" & vbLf
     Private Const GutIndex As String = "Header text before the listings 11" & vbLf &
         "<==Start GUTINDEX.ALL listings==>" & vbLf & "GUTINDEX.99" & vbLf &
@@ -24,8 +25,8 @@ Public Class BrabeRenTests
         "Unicode Book, by Some Writer                           12345" & vbLf &
         "Short Path Book, by A Writer                            2222" & vbLf &
         "Tiny Path Book                                          3333" & vbLf &
-        "Dec 1999 Old Book, by Old Author [oldbkxx.xxx]" & vbLf &
-        "Dec 1999 Lost Letter Book [?licexx.xxx]" & vbLf &
+        "Dec 1999 Lost Letter Book [?licexx.xxx]" & vbLf & "GUTINDEX-1998" & vbLf &
+        "Dec 1998 Old Book, by Old Author [oldbkxx.xxx]" & vbLf &
         "Audio: Spoken Book                                      4444" & vbLf &
         "A line with no book at all" & vbLf
     Private Const OzCatalogue As String = "0100011,0100011,txt,Oz Book by Oz Author" & vbLf &
@@ -129,12 +130,13 @@ Public Class BrabeRenTests
                 Assert.Equal("Project Gutenberg: 8 titles.", Catalog.Text)
                 Assert.Equal("Alice's Adventures in Wonderland, by Lewis Carroll", Titles()(0))
             End Sub)
-        ' The candidate paths for a number (full, -0, short, tiny -8), old "xx.x" names, a "?" name
-        ' tried from 9 down, PG-OZ entries; skipped: the header, Audio, no book, short OZ lines.
+        ' The candidate paths for a number (full, -0, short, tiny -8), old "xx.x" names in the
+        ' heading's year folder, a "?" name tried from 9 down, PG-OZ entries; skipped: the header,
+        ' Audio, no book, short OZ lines.
         Assert.Equal({"</1/1/11/11.txt>,<>,<>,<Alice's Adventures in Wonderland, by Lewis Carroll>",
                       "</0200021/0200021h.html>,<>,<>,<Another Oz Book *PG-OZ*>",
                       "</etext99/2lice10.txt>,<>,<>,<Lost Letter Book>",
-                      "</etext99/oldbk10.txt>,<>,<>,<Old Book, by Old Author>",
+                      "</etext98/oldbk10.txt>,<>,<>,<Old Book, by Old Author>",
                       "</0100011/0100011.txt>,<>,<>,<Oz Book by Oz Author *PG-OZ*>",
                       "</2/2/2/2222/2222.txt>,<>,<>,<Short Path Book, by A Writer>",
                       "</3/3333/3333-8.txt>,<>,<>,<Tiny Path Book>",

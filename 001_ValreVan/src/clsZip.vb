@@ -215,6 +215,7 @@ Public Class clsZip
 
     Public Function AddFileToZip(ExistingZipfile As String, FileToZip As String) As Boolean
         ' Add a file to an existing zip file
+        Dim existingZip As ZipFile = Nothing
 
         Try
             ' With no archive present, this falls back to building a new one with the single file.
@@ -223,7 +224,7 @@ Public Class clsZip
                 Return Zip(ExistingZipfile, FileToZip)
             Else
                 ' Zipfile exists, so update the existing file
-                Dim existingZip As New ZipFile(ExistingZipfile) With {
+                existingZip = New ZipFile(ExistingZipfile) With {
                     .NameTransform = New ZipNameTransform(clsShared.cFile.PathOnly(ExistingZipfile))
                 }
 
@@ -235,6 +236,8 @@ Public Class clsZip
             End If
         Catch ex As Exception
             clsShared.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            ' Close releases the archive, dropping the unfinished update.
+            If existingZip IsNot Nothing Then existingZip.Close()
             Return False
         End Try
     End Function

@@ -161,8 +161,8 @@ Public Class frmCatalog
                     strBook = clsShared.cText.RemoveDblSpaces(strBook)
                 End If
 
-                ' The saved name always ends in ".txt".
-                LongFilename = Prefix & strBook & " (GUT " & clsShared.cFile.Fileroot(ShortFilename) & ").txt"
+                ' The saved name keeps the book file's extension, so a zip is unpacked below.
+                LongFilename = Prefix & strBook & " (GUT " & clsShared.cFile.Fileroot(ShortFilename) & ")." & clsShared.cFile.ExtOnly(ShortFilename)
 
                 ' An empty path falls back to the data folder and is written back to the box.
                 If ReadPath = "" Then ReadPath = sDataPath
@@ -261,7 +261,7 @@ Public Class frmCatalog
             MsgBox(clsShared.cLang.GetTranslation("Please enter one or more words to search for"))
         Else
             If ListView1.FocusedItem Is Nothing Then ListView1.FocusedItem = ListView1.Items(0)
-            li = ListView1.FindItemWithText(strFind, False, CInt(ListView1.FocusedItem.SubItems(1).Tag) + 1)
+            li = ListView1.FindItemWithText(strFind, False, ListView1.FocusedItem.Index + 2)
             If li Is Nothing Then
                 ' No later match wraps round to the first match.
                 FindFirst()
@@ -286,9 +286,8 @@ Public Class frmCatalog
             MsgBox(clsShared.cLang.GetTranslation("Please enter one or more words to search for"))
         Else
             If ListView1.FocusedItem Is Nothing Then ListView1.FocusedItem = ListView1.Items(ListView1.Items.Count - 1)
-            ' Tag is the 1-based record number, so Tag - 2 is the 0-based index of the item above
-            ' the focused one.
-            For i As Integer = CInt(ListView1.FocusedItem.SubItems(1).Tag) - 2 To 0 Step -1
+            ' Index - 1 is the row above the focused one in the list shown.
+            For i As Integer = ListView1.FocusedItem.Index - 1 To 0 Step -1
                 li = ListView1.Items(i)
                 If InStr(li.Text, strFind, CompareMethod.Text) Then
                     'the next lines are the same as FindFirst
@@ -430,8 +429,8 @@ Public Class frmCatalog
     Private colDisplayItems As New Collection
 
     ''' <summary>
-    ''' Rebuilds colItems from GutIndex2.txt and shows it in the virtual list. Any exception is
-    ''' swallowed, leaving the list as far as it got.
+    ''' Rebuilds colItems from GutIndex2.txt and shows it in the virtual list. An exception is
+    ''' logged and shown in the status bar, leaving the list as far as it got.
     ''' </summary>
     Private Sub LoadVer2Catalogue()
         Dim GutenTextPath As String
@@ -487,8 +486,7 @@ Public Class frmCatalog
                         mListItem.SubItems.Add("")
                         mListItem.SubItems.Add(clsShared.cFile.FileOnly(aFields(0)))
                         mListItem.SubItems.Add("")
-                        ' The 1-based record number; the find routines and SearchForVirtualItem
-                        ' turn it back into a list index.
+                        ' The 1-based record number in the full catalogue.
                         mListItem.SubItems(1).Tag = CurRecord
                         ' The path keeps its leading "/", which UpdateCurrent drops when building
                         ' the URL.
@@ -510,6 +508,11 @@ Public Class frmCatalog
 
             TimerFilter.Start()
         Catch ex As Exception
+            If FileStream IsNot Nothing Then FileStream.Close()
+            clsShared.cSubs.NormalMouse()
+            tssStatus.Text = ex.Message
+            clsShared.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            TimerFilter.Start()
         End Try
 
     End Sub
@@ -800,8 +803,9 @@ oops:
                             If strEntry.StartsWith("GUTINDEX.") Then
                                 gutFileID = Strings.Right(strEntry, 2)
                             ElseIf strEntry.StartsWith("GUTINDEX-") Then
-                                ' Zero-based characters 10 and 11, so "GUTINDEX-1999" gives "99".
-                                gutFileID = strEntry.Substring(10, 2)
+                                ' The year's last two digits, zero-based characters 11 and 12, so
+                                ' "GUTINDEX-1998" gives "98".
+                                gutFileID = strEntry.Substring(11, 2)
                             End If
 
                             'test for number at end
@@ -986,6 +990,7 @@ oops:
                 ' True whenever GUTINDEX.ALL had any lines, even if no book was matched.
                 If intEntries > 0 Then ReturnValue = True
             Catch ex As Exception
+                If FileStream IsNot Nothing Then FileStream.Close()
                 tssStatus.Text = ex.Message
                 clsShared.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
             End Try
@@ -1387,15 +1392,18 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' Always searches the full colItems, ignoring case and matching anywhere in the title. The
-    ''' 1-based record number minus one is returned as the index.
+    ''' Searches the rows shown, colDisplayItems while a filter is active, else colItems, ignoring
+    ''' case and matching anywhere in the title. The 1-based row number minus one is returned as
+    ''' the index.
     ''' </summary>
     Private Sub ListView1_SearchForVirtualItem(sender As Object, e As SearchForVirtualItemEventArgs) Handles ListView1.SearchForVirtualItem
+        Dim Row As Integer = 0
         If e.IsTextSearch Then
-            For Each li As ListViewItem In colItems
-                If CType(li.SubItems(1).Tag, Integer) >= e.StartIndex Then
+            For Each li As ListViewItem In If(ListIsFiltered, colDisplayItems, colItems)
+                Row += 1
+                If Row >= e.StartIndex Then
                     If InStr(li.Text, e.Text, CompareMethod.Text) > 0 Then
-                        e.Index = CType(li.SubItems(1).Tag, Integer) - 1
+                        e.Index = Row - 1
                         Exit Sub
                     End If
                 End If

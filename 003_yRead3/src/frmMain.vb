@@ -175,6 +175,7 @@ Partial Friend Class frmMain
             cSettings.SaveSettings(SETTINGS_FILE)
             If RunOnExit <> "" Then cFile.RunFile(RunOnExit)
         Catch ex As Exception
+            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
             cLog.WriteActionsToLog()
         End Try
         Try
@@ -240,13 +241,12 @@ Partial Friend Class frmMain
             If AddSentence(StartPos) Then
                 Try
                     Talker.Start()
-                Catch
-
-                Finally
-                    ' These are set in Finally so the buttons show playing even if Start throws.
                     tsbPause.Enabled = True
                     tsbStop.Enabled = True
                     tsbPlay.Enabled = False
+                Catch ex As Exception
+                    cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+                    cSubs.NormalMouse()
                 End Try
             End If
         Catch ex As Exception
@@ -587,6 +587,7 @@ Partial Friend Class frmMain
                     cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
                 End Try
                 ShowStoppedIcons()
+                cSubs.NormalMouse()
             End If
         End If
     End Sub

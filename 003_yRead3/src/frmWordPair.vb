@@ -46,11 +46,11 @@ Friend Class frmWordPair
 #Region "Speech Handlers"
     Private Sub cmdTestOrig_Click(sender As Object, e As EventArgs) Handles cmdTestOrig.Click
         ' Both spellings are lower-cased before they are spoken.
-        Talker.Say(LCase(Text1.Text))
+        Talker?.Say(LCase(Text1.Text))
     End Sub
 
     Private Sub cmdTestNew_Click(sender As Object, e As EventArgs) Handles cmdTestNew.Click
-        Talker.Say(LCase(Text2.Text))
+        Talker?.Say(LCase(Text2.Text))
     End Sub
 #End Region
 
