@@ -94,9 +94,9 @@ Public Class clsUpdate
         Try
             Dim FileRow As String
             Dim CurFile As Integer = 0
-            Dim FilesF As Integer = FileCol.Count
+            Dim TotalFiles As Integer = FileCol.Count
 
-            If FilesF > 0 Then
+            If TotalFiles > 0 Then
                 ' Items are relative to RootFolder. Stripping RootFolder from the combined path
                 ' gives entry names relative to that root.
                 ZipFileO.NameTransform = New ZipNameTransform(RootFolder)
@@ -108,7 +108,7 @@ Public Class clsUpdate
                     ZipFileO.Add(IO.Path.Combine(RootFolder, FileRow))
                     ' Progress counts files queued for the update. The archive is only written at
                     ' CommitUpdate, which can take a while, hence the message before it.
-                    RaiseEvent UpdateProgress(CurFile, FilesF)
+                    RaiseEvent UpdateProgress(CurFile, TotalFiles)
                 Next
                 RaiseEvent Message("Committing Zip changes")
                 ZipFileO.CommitUpdate()

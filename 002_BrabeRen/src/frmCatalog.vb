@@ -323,7 +323,7 @@ Public Class frmCatalog
     ''' </summary>
     Private Function RegenVer2Catalogue() As Boolean
         Dim blnOK As Boolean
-        Dim GutfiletxtPath As String
+        Dim AusCatalogPath As String
 
         blnOK = False
 
@@ -333,8 +333,8 @@ Public Class frmCatalog
         If ParseLSLR() = True Then
             If ParseVer2GutindexAll() = True Then
                 blnOK = True
-                GutfiletxtPath = IO.Path.Combine(sDataPath, AusCatalogFile)
-                If clsShared.cFile.FileExists(GutfiletxtPath) Then ParseAusCatalogue()
+                AusCatalogPath = IO.Path.Combine(sDataPath, AusCatalogFile)
+                If clsShared.cFile.FileExists(AusCatalogPath) Then ParseAusCatalogue()
 
                 SortVer2Catalogue()
             End If
@@ -358,18 +358,18 @@ Public Class frmCatalog
         ' The separator must never occur in a catalogue line, or the line is split at the wrong
         ' place when restored.
         Const sSeparator As String = "#@#"
-        Dim GutfiletxtPath As String
+        Dim GutenTextPath As String
         Dim saGut2File() As String
         Dim sSplit() As String
         Dim i As Integer
         Dim sFinalString As String
 
-        GutfiletxtPath = IO.Path.Combine(sDataPath, yBook2CatalogueFile)
+        GutenTextPath = IO.Path.Combine(sDataPath, yBook2CatalogueFile)
 
         clsShared.cSubs.BusyMouse()
         tssStatus2.Text = "Sorting catalogue"
         Application.DoEvents()
-        saGut2File = clsShared.cFile.TextFileIntoArray(GutfiletxtPath)
+        saGut2File = clsShared.cFile.TextFileIntoArray(GutenTextPath)
 
         ' With fewer than three lines the file is left unchanged.
         If UBound(saGut2File) > 1 Then
@@ -396,7 +396,7 @@ Public Class frmCatalog
 
             tssStatus2.Text = "Writing sorted catalogue"
             Application.DoEvents()
-            clsShared.cFile.WriteTextFile(GutfiletxtPath, Join(saGut2File, Chr(13) & Chr(10)), False)
+            clsShared.cFile.WriteTextFile(GutenTextPath, Join(saGut2File, Chr(13) & Chr(10)), False)
             tssStatus2.Text = "Catalogue ready"
             Application.DoEvents()
         End If
@@ -637,13 +637,13 @@ oops:
         ' resumes.
         Dim x As Short
         Dim y As Short
-        Dim mvarBookLibID As String
+        Dim BookLibID As String
         Dim strExt As String
         Dim SpacePos As Short
         Dim BookID As String
         Dim FoundDir As Boolean = False
 
-        mvarBookLibID = ""
+        BookLibID = ""
 
         ioTextFile = clsShared.cFile.OpenAsciiFile(IO.Path.Combine(sDataPath, LSFile))
 
@@ -668,11 +668,11 @@ oops:
 
                 If x > 0 And y > x + 1 Then
                     ' A directory header starts with "." and ends with ":"; "./1/2/12:" gives
-                    ' mvarBookLibID "/1/2/12".
+                    ' BookLibID "/1/2/12".
                     If x = 1 And y = Len(sTextLine) Then
                         'Set Directory
                         FoundDir = True
-                        mvarBookLibID = Mid(sTextLine, 2, Len(sTextLine) - 2)
+                        BookLibID = Mid(sTextLine, 2, Len(sTextLine) - 2)
                     End If
                 End If
 
@@ -690,9 +690,9 @@ oops:
                         If "htmltxtzip".Contains(strExt) Then
                             If UseLastWord Then
                                 SpacePos = CShort(InStrRev(sTextLine, " ", -1, CompareMethod.Binary))
-                                BookID = mvarBookLibID & "/" & Trim(Mid(sTextLine, SpacePos))
+                                BookID = BookLibID & "/" & Trim(Mid(sTextLine, SpacePos))
                             Else
-                                BookID = mvarBookLibID & "/" & sTextLine
+                                BookID = BookLibID & "/" & sTextLine
                             End If
 
                             sLine.AppendLine(BookID)
@@ -1006,7 +1006,7 @@ oops:
     ''' file and before SortVer2Catalogue.
     ''' </summary>
     Private Sub ParseAusCatalogue()
-        Dim Gutindex As Integer
+        Dim AusIndex As Integer
         Dim PGOZFile As StreamWriter
         Dim GutBookID As String
         Dim GutBookFile As String
@@ -1024,12 +1024,12 @@ oops:
         tssStatus2.Text = "Adding PG-OZ files"
         Application.DoEvents()
 
-        Dim GutindexTxt() As String
-        GutindexTxt = clsShared.cFile.TextFileIntoArray(sDataPath & AusCatalogFile)
+        Dim AusCatalogTxt() As String
+        AusCatalogTxt = clsShared.cFile.TextFileIntoArray(sDataPath & AusCatalogFile)
         PGOZFile = clsShared.cFile.OpenAppendFile(sDataPath & yBook2CatalogueFile)
-        For Gutindex = 0 To GutindexTxt.Length - 1
+        For AusIndex = 0 To AusCatalogTxt.Length - 1
             ' Limit 4 keeps commas in the title.
-            Dim sThisLine() As String = Split(GutindexTxt(Gutindex), ",", 4)
+            Dim sThisLine() As String = Split(AusCatalogTxt(AusIndex), ",", 4)
             If sThisLine.Length = 4 Then
                 GutBookID = sThisLine(0)
                 GutBookFile = sThisLine(1)
@@ -1052,7 +1052,7 @@ oops:
                 ' it before searching.
                 PGOZFile.WriteLine("<" & GutBookTitle & " " & PGOZTAG & ">")
             End If
-        Next Gutindex
+        Next AusIndex
         PGOZFile.Close()
 
         tssStatus2.Text = "Catalogue generated"
@@ -1105,27 +1105,27 @@ oops:
 
         Dim LRec As Integer
         Dim Start As Integer
-        Dim finishd As Integer
+        Dim Finish As Integer
         Dim Match As Boolean
 
-        Start = 0 : LRec = 0 : finishd = RecCount - 1
+        Start = 0 : LRec = 0 : Finish = RecCount - 1
         If RecCount = 0 Then FindRec = -1 : Exit Function
         If sArray(Start) = RecToFind Then
             LRec = Start : Match = True
-        ElseIf sArray(finishd) = RecToFind Then
-            LRec = finishd : Match = True
+        ElseIf sArray(Finish) = RecToFind Then
+            LRec = Finish : Match = True
         End If
-        While Start <= finishd And Not Match
-            ' Integer division picks the midpoint; for Start 0 and finishd 9, LRec is 4.
-            LRec = (Start + finishd) \ 2
+        While Start <= Finish And Not Match
+            ' Integer division picks the midpoint; for Start 0 and Finish 9, LRec is 4.
+            LRec = (Start + Finish) \ 2
             If sArray(Start) = RecToFind Then
                 LRec = Start : Match = True
-            ElseIf sArray(finishd) = RecToFind Then
-                LRec = finishd : Match = True
+            ElseIf sArray(Finish) = RecToFind Then
+                LRec = Finish : Match = True
             ElseIf sArray(LRec) = RecToFind Then
                 Match = True
             ElseIf sArray(LRec) > RecToFind Then
-                finishd = LRec - 1
+                Finish = LRec - 1
             ElseIf sArray(LRec) < RecToFind Then
                 Start = LRec + 1
             End If
@@ -1204,10 +1204,10 @@ ErrorHandler:
     ''' ls-R and GUTINDEX.ALL are present; the PG-OZ file is optional.
     ''' </summary>
     Private Sub ScanSourceFiles()
-        Dim blHTMLAvxee As Boolean
+        Dim blSourcesFound As Boolean
 
         'LSR file
-        blHTMLAvxee = True
+        blSourcesFound = True
         If clsShared.cFile.FileExists(sDataPath + LSFile) And clsShared.cFile.FileSize(sDataPath + LSFile) > 50 Then
             lblLSRExists.Text = "YES"
             lblLSRExists.ForeColor = System.Drawing.Color.Green
@@ -1216,7 +1216,7 @@ ErrorHandler:
             lblLSRExists.Text = "NO"
             lblLSRExists.ForeColor = System.Drawing.Color.Red
             lblLSRDate.Text = "-"
-            blHTMLAvxee = False
+            blSourcesFound = False
         End If
 
         If clsShared.cFile.FileExists(sDataPath + USCatalogFile) And clsShared.cFile.FileSize(sDataPath + USCatalogFile) > 50 Then
@@ -1227,10 +1227,10 @@ ErrorHandler:
             lblGUTINDEXExists.Text = "NO"
             lblGUTINDEXExists.ForeColor = System.Drawing.Color.Red
             lblGUTINDEXDate.Text = "-"
-            blHTMLAvxee = False
+            blSourcesFound = False
         End If
 
-        If blHTMLAvxee = True Then
+        If blSourcesFound = True Then
             cmdRegenCatalogue.Enabled = True
         Else
             cmdRegenCatalogue.Enabled = False
@@ -1452,7 +1452,7 @@ ErrorHandler:
     ''' interval is 500 ms and three ticks are needed, and each keypress resets the count. The
     ''' filter therefore runs about 1 to 1.5 seconds after the last keypress.
     ''' </summary>
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles TimerFilter.Tick
+    Private Sub TimerFilter_Tick(sender As Object, e As EventArgs) Handles TimerFilter.Tick
         TimerFilter.Stop()
 
         CountSinceKeypress += 1

@@ -157,7 +157,7 @@ Partial Friend Class frmMain
         GUT = New BrabeRen.frmCatalog(DataPath, "YOUR_AFFILIATE_TAG")
         GUT.LoadCat()
         Updater = New frmUpdater(cSettings, cLog)
-        ' TimerUpdate fires once, 5000 ms after startup, because Timer3_Tick disables it.
+        ' TimerUpdate fires once, 5000 ms after startup, because TimerUpdate_Tick disables it.
         TimerUpdate.Enabled = True
         CheckReg()
         frmSplash.Hide()
@@ -599,7 +599,7 @@ Partial Friend Class frmMain
     ''' This is one-shot: the first tick disables the timer. The manual check handlers also disable
     ''' it, so no automatic check follows.
     ''' </summary>
-    Private Sub Timer3_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TimerUpdate.Tick
+    Private Sub TimerUpdate_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TimerUpdate.Tick
         TimerUpdate.Enabled = False
         If Not Updater.NoAutoCheck Then
             If Updater.DoCheckNow Then
@@ -677,7 +677,7 @@ Partial Friend Class frmMain
         End If
     End Sub
 
-    Private Sub mnuPron_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPron.Click
+    Private Sub mnuPron_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPron.Click
         Dim LexForm As New frmLex
         LexForm.ShowDialog()
     End Sub
