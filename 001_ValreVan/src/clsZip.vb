@@ -135,7 +135,7 @@ Public Class clsZip
         Dim nfilename As String = ""
         Dim FileRow As String = ""
         Dim Counter As Integer
-        Dim TotalFiles = CInt(colFilesWithPaths.Count)
+        Dim TotalFiles = colFilesWithPaths.Count
 
         If (TargetZip.Length = 0) Then
             clsShared.cLog.AddAction("No name specified", "Zip file name error")

@@ -73,8 +73,8 @@ Public Class frmCatalog
     End Sub
 
     Private Sub cmdDefaults_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdDefaults.Click
-        txtCatalogURL.Text = "http://www.gutenberg.org/dirs/"
-        txtDLSource.Text = "http://www.gutenberg.org/dirs/"
+        txtCatalogURL.Text = BooksHtml
+        txtDLSource.Text = BookRoot
         txtDownloadPath.Text = sDataPath
     End Sub
 
@@ -396,7 +396,7 @@ Public Class frmCatalog
 
             tssStatus2.Text = "Writing sorted catalogue"
             Application.DoEvents()
-            clsShared.cFile.WriteTextFile(GutenTextPath, Join(saGut2File, Chr(13) & Chr(10)), False)
+            clsShared.cFile.WriteTextFile(GutenTextPath, Join(saGut2File, vbCrLf), False)
             tssStatus2.Text = "Catalogue ready"
             Application.DoEvents()
         End If
@@ -411,7 +411,7 @@ Public Class frmCatalog
     Private Sub cmdWebCat_Click(eventSender As Object, eventArgs As EventArgs)
         Dim cWWW As New clsWww(clsShared.cLog)
 
-        MsgBox("Your web browser will now open with the Gutenberg index displayed." & Chr(13) & Chr(10) & "Download the files 'LS-R' (NOT LS-lR!) and 'GUTINDEX.ALL' and save them to " & sDataPath & Chr(13) & Chr(10) & "Afterwards, click Regen Catalogue to create a catalogue from the data.")
+        MsgBox("Your web browser will now open with the Gutenberg index displayed." & vbCrLf & "Download the files 'LS-R' (NOT LS-lR!) and 'GUTINDEX.ALL' and save them to " & sDataPath & vbCrLf & "Afterwards, click Regen Catalogue to create a catalogue from the data.")
         cWWW.WebSiteVisit("http://www.gutenberg.net/dirs/")
 
         If MsgBox("Click OK once you've downloaded 'LS-R' and 'Gutindex.all'", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
@@ -737,7 +737,6 @@ oops:
         Dim TestString As String = ""
         Dim TestString2 As String = ""
         Dim AlternativeFile As String = ""
-        Dim FilePart1 As Integer
         Dim i As Integer
         Dim thePickedOne As Integer
         Dim GutFilesTxt As String()
@@ -824,7 +823,7 @@ oops:
                                     SearchForFile = BuildPathPlusFile(TestString)
 
                                     thePickedOne = FindRec(GutFilesTxt, NumRec, SearchForFile)
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
 
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, Replace(SearchForFile, ".txt", "-0.txt"))
                                         If (thePickedOne > 0) Then
@@ -835,7 +834,7 @@ oops:
                                             TestString = TestString & "-0"
                                         End If
                                     End If
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
 
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, Replace(SearchForFile, ".txt", "-8.txt"))
                                         If (thePickedOne > 0) Then
@@ -844,12 +843,12 @@ oops:
                                         End If
                                     End If
 
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
                                         SearchForFile = BuildShortPathPlusFile(TestString)
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, SearchForFile)
                                     End If
 
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
 
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, Replace(SearchForFile, ".txt", "-0.txt"))
                                         If (thePickedOne > 0) Then
@@ -857,19 +856,19 @@ oops:
                                             TestString = TestString & "-0"
                                         End If
                                     End If
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, Replace(SearchForFile, ".txt", "-8.txt"))
                                         If (thePickedOne > 0) Then
                                             TestString2 = TestString
                                             TestString = TestString & "-8"
                                         End If
                                     End If
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
                                         SearchForFile = BuildTinyPathPlusFile(TestString)
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, SearchForFile)
                                     End If
 
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
 
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, Replace(SearchForFile, ".txt", "-8.txt"))
                                         If (thePickedOne > 0) Then
@@ -877,7 +876,7 @@ oops:
                                             TestString = TestString & "-8"
                                         End If
                                     End If
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, Replace(SearchForFile, ".txt", "-0.txt"))
                                         If (thePickedOne > 0) Then
                                             TestString2 = TestString
@@ -885,23 +884,21 @@ oops:
                                         End If
                                     End If
 
-                                    If (thePickedOne = -1) Then
+                                    If (thePickedOne = NOT_FOUND) Then
                                         thePickedOne = FindRec(GutFilesTxt, NumRec, TestString)
                                     End If
                                 Else
-                                    thePickedOne = -1
+                                    thePickedOne = NOT_FOUND
                                 End If
 
-                                If thePickedOne <> -1 Then
-                                    FilePart1 = thePickedOne
-
+                                If thePickedOne <> NOT_FOUND Then
                                     '<mod ver2> removed [illustrations] if present
                                     Position = InStr(strEntry, "[")
                                     If Position > 0 Then
                                         strEntry = Trim(Strings.Left(strEntry, Position - 1))
                                     End If
 
-                                    AlternativeFile = GutFilesTxt(FilePart1)
+                                    AlternativeFile = GutFilesTxt(thePickedOne)
                                     ' Removes the book number from the title text. An entry left
                                     ' empty is not written.
                                     strEntry = Trim(Replace(strEntry, TestString2, ""))
@@ -944,7 +941,7 @@ oops:
                                             ' wins.
                                             For i = 9 To 0 Step -1
                                                 thePickedOne = FindRec(GutFilesTxt, NumRec, Replace(AlternativeFile, "?", CStr(i)))
-                                                If thePickedOne <> -1 Then
+                                                If thePickedOne <> NOT_FOUND Then
                                                     AlternativeFile = Replace(AlternativeFile, "?", CStr(i))
                                                     TestString = Replace(TestString, "?", CStr(i)) 'this is for later
                                                     Exit For
@@ -962,7 +959,7 @@ oops:
 
                                         If strEntry.Length() > 0 Then
                                             thePickedOne = FindRec(GutFilesTxt, NumRec, AlternativeFile)
-                                            If (thePickedOne <> -1) Then BookFound = True
+                                            If (thePickedOne <> NOT_FOUND) Then BookFound = True
                                         End If
                                     End If
                                 End If
@@ -1109,7 +1106,7 @@ oops:
         Dim Match As Boolean
 
         Start = 0 : LRec = 0 : Finish = RecCount - 1
-        If RecCount = 0 Then FindRec = -1 : Exit Function
+        If RecCount = 0 Then FindRec = NOT_FOUND : Exit Function
         If sArray(Start) = RecToFind Then
             LRec = Start : Match = True
         ElseIf sArray(Finish) = RecToFind Then
@@ -1131,7 +1128,7 @@ oops:
             End If
         End While
         If Match Then FindRec = LRec : Exit Function
-        FindRec = -1
+        FindRec = NOT_FOUND
         Exit Function
 
 ErrorHandler:

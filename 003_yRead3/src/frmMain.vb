@@ -529,11 +529,11 @@ Partial Friend Class frmMain
             If FileBeginning <= 5 Then FileBeginning = InStrRev(RichTextBox1.Text, "A Project Gutenberg of Australia")
 
             If FileBeginning > 0 Then
-                ActualBeginning = InStr(CType(FileBeginning, Integer), RichTextBox1.Text, "***", CompareMethod.Text)
+                ActualBeginning = InStr(FileBeginning, RichTextBox1.Text, "***", CompareMethod.Text)
                 ' Places the caret three characters past the "***" found after the marker.
                 ' Example: "***" at 1-based 500 puts the caret at 0-based 505.
                 If ActualBeginning > 0 Then FileBeginning = ActualBeginning + 6
-                RichTextBox1.Select(CType(FileBeginning - 1, Integer), 0)
+                RichTextBox1.Select(FileBeginning - 1, 0)
             End If
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
