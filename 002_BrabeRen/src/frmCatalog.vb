@@ -1090,8 +1090,8 @@ oops:
     ''' <summary>
     ''' Binary search over sArray(0 .. RecCount-1). The array must already be sorted in the same
     ''' order as the &lt; and &gt; string comparisons below, or matches are missed. Returns the
-    ''' index of a match or -1, and RecCount 0 returns -1 at once. Both ends are checked on every
-    ''' pass as well as the midpoint.
+    ''' index of a match or NOT_FOUND (-1), and RecCount 0 returns NOT_FOUND at once. Both ends
+    ''' are checked on every pass as well as the midpoint.
     ''' </summary>
     Private Function FindRec(ByRef sArray() As String, ByVal RecCount As Integer, ByVal RecToFind As String) As Integer
 
